@@ -50,14 +50,14 @@
                         </div>
                         <div class="input_div" style="width: 6% !Important">
                             <p>
-                                IP &nbsp<input type="radio" id="chkOP" name="chkIPOP" tabindex="X"
+                                OP &nbsp<input type="radio" id="chkOP" name="chkIPOP" tabindex="X"
                                     runat="server" checked value="O">
                                 <span></span>
                             </p>
                         </div>
                         <div class="input_div" style="width: 6% !Important">
                             <p>
-                                OP &nbsp<input type="radio" id="chkIP" name="chkIPOP" tabindex="X"
+                                IP &nbsp<input type="radio" id="chkIP" name="chkIPOP" tabindex="X"
                                     runat="server" value="I">
                                 <span></span>
                             </p>
