@@ -431,6 +431,8 @@ Partial Class FrontDesk_ProcedureRateTabular
             Response.Output.Write(sw.ToString())
             Response.Flush()
             Response.End()
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
             _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
