@@ -14,6 +14,11 @@ Public Class ProcedureRateTests
         Next
     End Sub
 
+    ''' <summary>Procedures "{id} 01" to "{id} 12", rated 1 to 12.</summary>
+    Private Shared Sub AddTwelveProcedures(ByVal id As String)
+        AddProcedures(id, Enumerable.Range(1, 12).SelectMany(Function(n) New Object() {n.ToString("00"), "O", n}).ToArray())
+    End Sub
+
     Private Shared Function TickScheme() As PageClient
         Return New PageClient().Post("__EVENTTARGET", "chkScheme", "chkScheme", "on")
     End Function
@@ -105,7 +110,7 @@ Public Class ProcedureRateTests
     <Fact>
     Public Sub PageTwoShowsTheRowsAfterTheFirstTen()
         Dim id = NewCode()
-        AddProcedures(id, Enumerable.Range(1, 12).SelectMany(Function(n) New Object() {n.ToString("00"), "O", n}).ToArray())
+        AddTwelveProcedures(id)
         Dim page = New PageClient().Search("txtPocedure", id)
         Assert.Equal(10, page.Rows().Count)
         page.Post("__EVENTTARGET", "grdProcedure", "__EVENTARGUMENT", "Page$2", "txtPocedure", id)
@@ -115,7 +120,7 @@ Public Class ProcedureRateTests
     <Fact>
     Public Sub ExportToExcelSendsEveryMatchingRow()
         Dim id = NewCode()
-        AddProcedures(id, Enumerable.Range(1, 12).SelectMany(Function(n) New Object() {n.ToString("00"), "O", n}).ToArray())
+        AddTwelveProcedures(id)
         Dim page = New PageClient().Search("txtPocedure", id).Post("__EVENTTARGET", "btnExportExcel", "txtPocedure", id)
         Assert.Equal("attachment;filename=ProcedureSearchResult.xls", page.Headers("Content-Disposition"))
         Assert.Equal(12, page.Rows().Count)
