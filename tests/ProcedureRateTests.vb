@@ -6,6 +6,17 @@ Imports PageClient
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class ProcedureRateTests
+    Implements IDisposable
+
+    ''' <summary>Starts the codes of every row the test inserts; Dispose deletes those rows again.</summary>
+    Private ReadOnly id As String = NewCode()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each tableColumn In {"PROCATEGORY.PC_CODE", "PRODESCRIPTION.PD_CODE", "ROOMCATEGORY.RC_CODE", "PROIPRATE.PD_CODE", "SCHEME.SC_CODE", "SCHEMEIPRATE.SC_CODE", "SCHEMEOPRATE.SC_CODE"}
+            Dim parts = tableColumn.Split("."c)
+            Exec("DELETE FROM " & parts(0) & " WHERE " & parts(1) & " LIKE CONCAT(@p0, '%')", id)
+        Next
+    End Sub
 
     ''' <summary>Inserts procedures named "{id} {name}" with codes id & "0", id & "1" ..., all in category C.</summary>
     Private Shared Sub AddProcedures(ByVal id As String, ParamArray nameTypeRates() As Object)
@@ -25,7 +36,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub OpeningThePageListsCategoriesAndSetsTheDecimalCount()
-        Dim id = NewCode()
         Exec("INSERT INTO PROCATEGORY VALUES (@p0, @p1)", id, id & " Cardiology")
         Dim page As New PageClient
         Assert.Equal("=--Select--", page.Options("cmbCategory")(0))
@@ -35,7 +45,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub OpSearchShowsHospitalRateAndARateOrZeroPerScheme()
-        Dim id = NewCode()
         AddProcedures(id, "ECG", "D", 150, "XRAY", "R", 80.5)
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1), (@p2, @p3)", id & "A", id & " Alpha", id & "B", id & " Beta")
         Exec("INSERT INTO SCHEMEOPRATE VALUES (@p0, @p2, 120), (@p1, @p2, 110), (@p1, @p3, 95)", id & "A", id & "B", id & "0", id & "1")
@@ -47,7 +56,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub IpSearchShowsAColumnPerRoomCategory()
-        Dim id = NewCode()
         AddProcedures(id, "ECG", "D", 1, "XRAY", "R", 1)
         Exec("INSERT INTO ROOMCATEGORY VALUES (@p0, @p1), (@p2, @p3)", id & "1", id & " Ward", id & "2", id & " Private")
         Exec("INSERT INTO PROIPRATE VALUES (@p0, @p2, 300), (@p0, @p3, 500), (@p1, @p2, 250)", id & "0", id & "1", id & "1", id & "2")
@@ -58,7 +66,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub SchemeSearchShowsEachSchemesRatesAndAChosenSchemeNarrowsThem()
-        Dim id = NewCode()
         AddProcedures(id, "ECG", "D", 1)
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1), (@p2, @p3)", id & "A", id & " Alpha", id & "B", id & " Beta")
         Exec("INSERT INTO ROOMCATEGORY VALUES (@p0, @p1)", id, id & " Ward")
@@ -80,9 +87,8 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub NameCategoryAndTypeFiltersNarrowTheRows()
-        Dim id = NewCode()
         AddProcedures(id, "ECG LEAD", "D", 1, "BLOOD", "L", 2, "DRESSING", "P", 3, "SCAN", "R", 4)
-        Exec("INSERT INTO PROCATEGORY VALUES (@p0, 'Own')", id)
+        Exec("INSERT INTO PROCATEGORY VALUES (@p0, @p1)", id, id & " Own")
         Exec("UPDATE PRODESCRIPTION SET PC_CODE = @p0 WHERE PD_CODE = @p1", id, id & "3")
         Dim page As New PageClient
         Dim names = Function() page.Rows().Select(Function(r) r.Split("|"c)(1).Substring(id.Length + 1)).ToArray()
@@ -99,7 +105,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub TickingSchemeListsTheSchemes()
-        Dim id = NewCode()
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1)", id, id & " Star")
         Dim page = TickScheme()
         Assert.Equal("=--Select--", page.Options("cmbScheme")(0))
@@ -109,7 +114,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub PageTwoShowsTheRowsAfterTheFirstTen()
-        Dim id = NewCode()
         AddTwelveProcedures(id)
         Dim page = New PageClient().Search("txtPocedure", id)
         Assert.Equal(10, page.Rows().Count)
@@ -119,7 +123,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub ExportToExcelSendsEveryMatchingRow()
-        Dim id = NewCode()
         AddTwelveProcedures(id)
         Dim page = New PageClient().Search("txtPocedure", id).Post("__EVENTTARGET", "btnExportExcel", "txtPocedure", id)
         Assert.Equal("attachment;filename=ProcedureSearchResult.xls", page.Headers("Content-Disposition"))
@@ -128,9 +131,8 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub ClearAndCloseEmptyTheGridAndResetTheFields()
-        Dim id = NewCode()
         AddProcedures(id, "BLOOD", "L", 2)
-        Exec("INSERT INTO SCHEME VALUES (@p0, 'Own')", id)
+        Exec("INSERT INTO SCHEME VALUES (@p0, @p1)", id, id & " Own")
         Exec("INSERT INTO SCHEMEOPRATE VALUES (@p0, @p1, 5)", id, id & "0")
         For Each button In {"btnClear", "btnExit"}
             Dim fields = {"txtPocedure", id, "chkScheme", "on", "chkLab", "on", "cmbCategory", "C"}
@@ -147,7 +149,6 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub WarnsWhenNothingMatchesAndWhenSchemeIsTickedWithNothingEntered()
-        Dim id = NewCode()
         For Each fields In {({"chkIPOP", "O"}), ({"chkIPOP", "I"}), ({"chkScheme", "on"})}
             Dim page = New PageClient().Search({"txtPocedure", id}.Concat(fields).ToArray())
             Assert.Equal({"No procedures found in a given criteria"}, page.Warnings())
@@ -165,7 +166,7 @@ Public Class ProcedureRateTests
         Dim page As New PageClient
         Exec("RENAME TABLE SCHEMEOPRATE TO SCHEMEOPRATE_AWAY")
         Try
-            page.Search("txtPocedure", NewCode())
+            page.Search("txtPocedure", id)
         Finally
             Exec("RENAME TABLE SCHEMEOPRATE_AWAY TO SCHEMEOPRATE")
         End Try
