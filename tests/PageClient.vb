@@ -101,9 +101,4 @@ Public Class PageClient
         End Using
     End Sub
 
-    ''' <summary>A code no other test run uses, for the rows a test inserts.</summary>
-    Public Shared Function NewCode() As String
-        Return "T" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
-    End Function
-
 End Class

@@ -9,7 +9,7 @@ Public Class ProcedureRateTests
     Implements IDisposable
 
     ''' <summary>Starts the codes of every row the test inserts; Dispose deletes those rows again.</summary>
-    Private ReadOnly id As String = NewCode()
+    Private ReadOnly id As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tableColumn In {"PROCATEGORY.PC_CODE", "PRODESCRIPTION.PD_CODE", "ROOMCATEGORY.RC_CODE", "PROIPRATE.PD_CODE", "SCHEME.SC_CODE", "SCHEMEIPRATE.SC_CODE", "SCHEMEOPRATE.SC_CODE"}
@@ -19,15 +19,15 @@ Public Class ProcedureRateTests
     End Sub
 
     ''' <summary>Inserts procedures named "{id} {name}" with codes id & "0", id & "1" ..., all in category C.</summary>
-    Private Shared Sub AddProcedures(ByVal id As String, ParamArray nameTypeRates() As Object)
+    Private Sub AddProcedures(ParamArray nameTypeRates() As Object)
         For i = 0 To nameTypeRates.Length - 1 Step 3
             Exec("INSERT INTO PRODESCRIPTION VALUES (@p0, @p1, 'C', @p2, @p3)", id & (i \ 3), id & " " & nameTypeRates(i), nameTypeRates(i + 1), nameTypeRates(i + 2))
         Next
     End Sub
 
     ''' <summary>Procedures "{id} 01" to "{id} 12", rated 1 to 12.</summary>
-    Private Shared Sub AddTwelveProcedures(ByVal id As String)
-        AddProcedures(id, Enumerable.Range(1, 12).SelectMany(Function(n) New Object() {n.ToString("00"), "O", n}).ToArray())
+    Private Sub AddTwelveProcedures()
+        AddProcedures(Enumerable.Range(1, 12).SelectMany(Function(n) New Object() {n.ToString("00"), "O", n}).ToArray())
     End Sub
 
     Private Shared Function TickScheme() As PageClient
@@ -45,7 +45,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub OpSearchShowsHospitalRateAndARateOrZeroPerScheme()
-        AddProcedures(id, "ECG", "D", 150, "XRAY", "R", 80.5)
+        AddProcedures("ECG", "D", 150, "XRAY", "R", 80.5)
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1), (@p2, @p3)", id & "A", id & " Alpha", id & "B", id & " Beta")
         Exec("INSERT INTO SCHEMEOPRATE VALUES (@p0, @p2, 120), (@p1, @p2, 110), (@p1, @p3, 95)", id & "A", id & "B", id & "0", id & "1")
         Dim page = New PageClient().Search("txtPocedure", id)
@@ -56,7 +56,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub IpSearchShowsAColumnPerRoomCategory()
-        AddProcedures(id, "ECG", "D", 1, "XRAY", "R", 1)
+        AddProcedures("ECG", "D", 1, "XRAY", "R", 1)
         Exec("INSERT INTO ROOMCATEGORY VALUES (@p0, @p1), (@p2, @p3)", id & "1", id & " Ward", id & "2", id & " Private")
         Exec("INSERT INTO PROIPRATE VALUES (@p0, @p2, 300), (@p0, @p3, 500), (@p1, @p2, 250)", id & "0", id & "1", id & "1", id & "2")
         Dim page = New PageClient().Search("txtPocedure", id, "chkIPOP", "I")
@@ -66,7 +66,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub SchemeSearchShowsEachSchemesRatesAndAChosenSchemeNarrowsThem()
-        AddProcedures(id, "ECG", "D", 1)
+        AddProcedures("ECG", "D", 1)
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1), (@p2, @p3)", id & "A", id & " Alpha", id & "B", id & " Beta")
         Exec("INSERT INTO ROOMCATEGORY VALUES (@p0, @p1)", id, id & " Ward")
         Exec("INSERT INTO SCHEMEIPRATE VALUES (@p0, @p2, @p3, 400), (@p1, @p2, @p3, 350)", id & "A", id & "B", id & "0", id)
@@ -87,7 +87,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub NameCategoryAndTypeFiltersNarrowTheRows()
-        AddProcedures(id, "ECG LEAD", "D", 1, "BLOOD", "L", 2, "DRESSING", "P", 3, "SCAN", "R", 4)
+        AddProcedures("ECG LEAD", "D", 1, "BLOOD", "L", 2, "DRESSING", "P", 3, "SCAN", "R", 4)
         Exec("INSERT INTO PROCATEGORY VALUES (@p0, @p1)", id, id & " Own")
         Exec("UPDATE PRODESCRIPTION SET PC_CODE = @p0 WHERE PD_CODE = @p1", id, id & "3")
         Dim page As New PageClient
@@ -114,7 +114,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub PageTwoShowsTheRowsAfterTheFirstTen()
-        AddTwelveProcedures(id)
+        AddTwelveProcedures()
         Dim page = New PageClient().Search("txtPocedure", id)
         Assert.Equal(10, page.Rows().Count)
         page.Post("__EVENTTARGET", "grdProcedure", "__EVENTARGUMENT", "Page$2", "txtPocedure", id)
@@ -123,7 +123,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub ExportToExcelSendsEveryMatchingRow()
-        AddTwelveProcedures(id)
+        AddTwelveProcedures()
         Dim page = New PageClient().Search("txtPocedure", id).Post("__EVENTTARGET", "btnExportExcel", "txtPocedure", id)
         Assert.Equal("attachment;filename=ProcedureSearchResult.xls", page.Headers("Content-Disposition"))
         Assert.Equal(12, page.Rows().Count)
@@ -131,7 +131,7 @@ Public Class ProcedureRateTests
 
     <Fact>
     Public Sub ClearAndCloseEmptyTheGridAndResetTheFields()
-        AddProcedures(id, "BLOOD", "L", 2)
+        AddProcedures("BLOOD", "L", 2)
         Exec("INSERT INTO SCHEME VALUES (@p0, @p1)", id, id & " Own")
         Exec("INSERT INTO SCHEMEOPRATE VALUES (@p0, @p1, 5)", id, id & "0")
         For Each button In {"btnClear", "btnExit"}
