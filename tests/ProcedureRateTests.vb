@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Net
+Imports System.Text.RegularExpressions
 Imports PageClient
 
 ' The tests share one database and the failing-query test takes a table away for a moment.
@@ -41,6 +42,8 @@ Public Class ProcedureRateTests
         Assert.Equal("=--Select--", page.Options("cmbCategory")(0))
         Assert.Contains(id & "=" & id & " Cardiology", page.Options("cmbCategory"))
         Assert.Equal("2", page.Value("hiddecimalcount"))
+        Assert.Equal(Regex.Matches(page.Html, "<div").Count, Regex.Matches(page.Html, "</div>").Count)
+        Assert.Single(Regex.Matches(page.Html, "id=""hdnColCount"""))
     End Sub
 
     <Fact>
