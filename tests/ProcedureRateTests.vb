@@ -113,6 +113,9 @@ Public Class ProcedureRateTests
         Assert.Equal("=--Select--", page.Options("cmbScheme")(0))
         Assert.Contains(id & "=" & id & " Star", page.Options("cmbScheme"))
         Assert.Contains("id=""divScheme"" class=""input_div"" style=""display:block;""", page.Html)
+        page.Post("__EVENTTARGET", "chkScheme")
+        Assert.Contains("id=""divScheme"" class=""input_div"" style=""display:none;""", page.Html)
+        Assert.Empty(page.Options("cmbScheme"))
     End Sub
 
     <Fact>
@@ -146,6 +149,7 @@ Public Class ProcedureRateTests
             Assert.Equal("", page.Value("txtPocedure"))
             Assert.Equal({True, False, False, False}, {"chkOP", "chkIP", "chkScheme", "chkLab"}.Select(AddressOf page.IsChecked))
             Assert.Empty(page.Options("cmbScheme"))
+            Assert.Contains("id=""divScheme"" class=""input_div"" style=""display:none;""", page.Html)
             Assert.Contains("<option selected=""selected"" value="""">--Select--</option>", page.Html)
         Next
     End Sub

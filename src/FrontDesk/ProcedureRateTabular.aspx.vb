@@ -34,6 +34,8 @@ Partial Class FrontDesk_ProcedureRateTabular
         chkRadiology.Checked = False
         chkRegANDCon.Checked = False
         chkScheme.Checked = False
+        ' Mono keeps the markup's parsed style over the one LoadViewState restores: remove it so Add writes (also below)
+        divScheme.Style.Remove("display")
         divScheme.Style.Add("display", "none")
         cmbScheme.DataSource = Nothing
         cmbScheme.DataBind()
@@ -454,6 +456,7 @@ Partial Class FrontDesk_ProcedureRateTabular
         chkRadiology.Checked = False
         chkRegANDCon.Checked = False
         chkScheme.Checked = False
+        divScheme.Style.Remove("display")
         divScheme.Style.Add("display", "none")
         cmbScheme.DataSource = Nothing
         cmbScheme.DataBind()
@@ -482,6 +485,7 @@ Partial Class FrontDesk_ProcedureRateTabular
             divScheme.Style.Add("display", "block")
 
         Else
+            divScheme.Style.Remove("display")
             divScheme.Style.Add("display", "none")
             cmbScheme.DataSource = Nothing
             cmbScheme.DataBind()
