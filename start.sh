@@ -45,6 +45,7 @@ http {
         root $SITE;
         location / { return 404; }
         location /Include/ { }
+        location /BlueTheme/ { }
         location ~ \.(aspx|axd)\$ {
             include /etc/nginx/fastcgi_params;
             fastcgi_param PATH_INFO "";

@@ -191,6 +191,7 @@ Public Class ProcedureRateTests
         Using client As New WebClient
             Assert.Contains("jQuery v3.2.1", client.DownloadString(SiteUrl & "/Include/JS/jquery-min-3.2.1.js"))
             Assert.Contains("function ShowError(title, message)", client.DownloadString(SiteUrl & "/Include/JS/common.js"))
+            Assert.Contains(".ftr_btn li { display: inline; }", client.DownloadString(SiteUrl & "/BlueTheme/css/main.css"))
         End Using
     End Sub
 
