@@ -156,7 +156,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                         procedureDetailsnew("Scheme") = obj(0)("SCC_DESC")
                         procedureDetailsnew("Procedure") = obj(0)("PDC_DESC")
                         For column = 0 To dtnew.Rows.Count - 1
-                            Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC") & "' and SCC_DESC=" & "'" & obj(0)("SCC_DESC") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE") & "'")
+                            Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC").ToString.Replace("'", "''") & "' and SCC_DESC=" & "'" & obj(0)("SCC_DESC").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                             If drarray.Count > 0 Then
                                 procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray.CopyToDataTable().Rows(0)("PDN_RATE"), hiddecimalcount.Value)
                             Else
@@ -242,7 +242,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                     procedureDetailsnew("Sl#") = his
                     procedureDetailsnew("Procedure") = obj(0)("PDC_DESC")
                     For column = 0 To dtnew.Rows.Count - 1
-                        Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE") & "'")
+                        Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                         If drarray.Count > 0 Then
                             procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray.CopyToDataTable().Rows(0)("PDN_RATE"), hiddecimalcount.Value)
                         Else
@@ -324,9 +324,9 @@ Partial Class FrontDesk_ProcedureRateTabular
                     If Not IsNothing(dtschemecolumn) Then
                         If dtschemecolumn.Rows.Count > 0 Then
                             For column = 0 To dtschemecolumn.Rows.Count - 1
-                                Dim arr() As DataRow = dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE") & "'")
+                                Dim arr() As DataRow = dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                                 If arr.Count > 0 Then
-                                    procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE") & "'").CopyToDataTable().Rows(0)("SCHEMERATE"), hiddecimalcount.Value)
+                                    procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'").CopyToDataTable().Rows(0)("SCHEMERATE"), hiddecimalcount.Value)
                                 Else
                                     procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(0, hiddecimalcount.Value)
                                 End If
