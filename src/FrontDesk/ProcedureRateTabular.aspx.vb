@@ -437,6 +437,8 @@ Partial Class FrontDesk_ProcedureRateTabular
             Throw
         Catch ex As Exception
             _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Response.ClearHeaders()
+            _grenscript.RunScript(Me, "ShowError('Warning','Failed to export procedure rates');", False)
         End Try
     End Sub
     Public Overloads Overrides Sub VerifyRenderingInServerForm(control As Control)
