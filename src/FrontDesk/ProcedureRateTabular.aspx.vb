@@ -60,10 +60,8 @@ Partial Class FrontDesk_ProcedureRateTabular
     Private Scheme As String = ""
 
     Private Sub ProcedureSearch(Optional ByVal AddCols As Boolean = True)
-        Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
         Dim sfilter As String = ""
         Dim _incon As String = ""
-        Dim daProcedures As New DataTable
 
         Try
             If txtPocedure.Value.Trim.Length() > 0 Then sfilter += "AND  PRODESCRIPTION.PDC_DESC LIKE '%" + txtPocedure.Value.Trim.ToUpper.Replace("'", "''") + "%'  "
@@ -102,7 +100,6 @@ Partial Class FrontDesk_ProcedureRateTabular
                 sfilter = sfilter.Substring(0, sfilter.Length - 3)
             End If
 
-            Dim dtcolumn As New DataColumn
             If IPOP = "IP" And Scheme = "N" Then
                 IPProcedureRate(sfilter, _incon, IPOP, Scheme)
             ElseIf IPOP = "OP" And Scheme = "N" Then
@@ -112,7 +109,6 @@ Partial Class FrontDesk_ProcedureRateTabular
             End If
 
         Catch ex As Exception
-            daProcedures.Dispose()
             _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             _grenscript.RunScript(Me, "ShowError('Warning','Failed to search procedure rates');", False)
         End Try
@@ -120,7 +116,6 @@ Partial Class FrontDesk_ProcedureRateTabular
 
     Public Sub ProcedureSchemeRate(Optional ByVal sFilter As String = "", Optional ByVal _incon As String = "", Optional ByVal IPOP As String = "", Optional ByVal Scheme As String = "")
         Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim sBuilder As New System.Text.StringBuilder
         Dim j = 1
         'in case of no rows
         Dim dtnew As New DataTable
@@ -213,7 +208,6 @@ Partial Class FrontDesk_ProcedureRateTabular
     Public Sub IPProcedureRate(Optional ByVal sFilter As String = "", Optional ByVal _incon As String = "", Optional ByVal IPOP As String = "", Optional ByVal Scheme As String = "")
 
         Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim sBuilder As New System.Text.StringBuilder
         Dim his As Integer = 0
         Try
             Dim dtProcedureRate = _settingsBLL.GetPRrocedureRateFD(sFilter, _incon, IPOP, Scheme)
@@ -276,7 +270,6 @@ Partial Class FrontDesk_ProcedureRateTabular
     End Sub
     Public Sub OPProcedureRate(Optional ByVal sFilter As String = "", Optional ByVal _incon As String = "")
         Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim sBuilder As New System.Text.StringBuilder
         Dim his As Integer = 0
         Dim dtschemecolumn As DataTable = New DataTable
         Dim dvProcedureRate As DataView = New DataView
@@ -393,7 +386,6 @@ Partial Class FrontDesk_ProcedureRateTabular
         If Not IsPostBack Then
             txtPocedure.Focus()
             Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-            Dim _doctorBll As New Cylaza.Mediware.CAS.Domain.DoctorBLL
             Dim dtbl As DataTable
             Dim HosDto As New Cylaza.Mediware.CAS.Core.HospitalDto
             Dim hbBll As New Cylaza.Mediware.CAS.Domain.HospitalBLL
