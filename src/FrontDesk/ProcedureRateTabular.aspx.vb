@@ -153,7 +153,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                         For column = 0 To dtnew.Rows.Count - 1
                             Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC").ToString.Replace("'", "''") & "' and SCC_DESC=" & "'" & obj(0)("SCC_DESC").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                             If drarray.Count > 0 Then
-                                procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray.CopyToDataTable().Rows(0)("PDN_RATE"), hiddecimalcount.Value)
+                                procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray(0)("PDN_RATE"), hiddecimalcount.Value)
                             Else
                                 procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(0, hiddecimalcount.Value)
                             End If
@@ -238,7 +238,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                     For column = 0 To dtnew.Rows.Count - 1
                         Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                         If drarray.Count > 0 Then
-                            procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray.CopyToDataTable().Rows(0)("PDN_RATE"), hiddecimalcount.Value)
+                            procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(drarray(0)("PDN_RATE"), hiddecimalcount.Value)
                         Else
                             procedureDetailsnew(dtnew.Rows(column)("RCC_DESC")) = FormatNumber(0, hiddecimalcount.Value)
                         End If
@@ -277,7 +277,7 @@ Partial Class FrontDesk_ProcedureRateTabular
         Try
             Dim dtProcedureRate = _settingsBLL.GetPRrocedureRateOPForFD(sFilter, _incon)
             If Not IsNothing(dtProcedureRate) And dtProcedureRate.Rows.Count > 0 Then
-                Dim PlanRow() As DataRow = dtProcedureRate.[Select]("PT_CODE is not null")
+                Dim PlanRow() As DataRow = dtProcedureRate.Select("PT_CODE is not null")
                 If Not IsNothing(PlanRow) Then
                     If PlanRow.Length > 0 Then
                         Dim rtSchemeCode As DataTable = PlanRow.CopyToDataTable()
@@ -319,7 +319,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                             For column = 0 To dtschemecolumn.Rows.Count - 1
                                 Dim arr() As DataRow = dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
                                 If arr.Count > 0 Then
-                                    procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(dtProcedureRate.Select("PT_CODE=" & "'" & dtschemecolumn.Rows(column)("PT_CODE").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'").CopyToDataTable().Rows(0)("SCHEMERATE"), hiddecimalcount.Value)
+                                    procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(arr(0)("SCHEMERATE"), hiddecimalcount.Value)
                                 Else
                                     procedureDetailsnew(dtschemecolumn.Rows(column)("PTC_DESC")) = FormatNumber(0, hiddecimalcount.Value)
                                 End If
