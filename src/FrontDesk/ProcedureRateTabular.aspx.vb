@@ -208,7 +208,7 @@ Partial Class FrontDesk_ProcedureRateTabular
     Public Sub IPProcedureRate(Optional ByVal sFilter As String = "", Optional ByVal _incon As String = "", Optional ByVal IPOP As String = "", Optional ByVal Scheme As String = "")
 
         Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim his As Integer = 0
+        Dim serialNo As Integer = 0
         Try
             Dim dtProcedureRate = _settingsBLL.GetPRrocedureRateFD(sFilter, _incon, IPOP, Scheme)
             If Not IsNothing(dtProcedureRate) And dtProcedureRate.Rows.Count > 0 Then
@@ -230,10 +230,10 @@ Partial Class FrontDesk_ProcedureRateTabular
                     dtdynamic.Columns.Add(dtnew.Rows(NewCol)("RCC_DESC"), GetType(String))
                 Next
 
-                his = 1
+                serialNo = 1
                 For Each obj In groups
                     Dim procedureDetailsnew As DataRow = dtdynamic.NewRow()
-                    procedureDetailsnew("Sl#") = his
+                    procedureDetailsnew("Sl#") = serialNo
                     procedureDetailsnew("Procedure") = obj(0)("PDC_DESC")
                     For column = 0 To dtnew.Rows.Count - 1
                         Dim drarray() As DataRow = dtProcedureRate.Select("RCC_DESC=" & "'" & dtnew.Rows(column)("RCC_DESC").ToString.Replace("'", "''") & "' and PD_CODE=" & "'" & obj(0)("PD_CODE").ToString.Replace("'", "''") & "'")
@@ -244,7 +244,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                         End If
                     Next
                     dtdynamic.Rows.Add(procedureDetailsnew)
-                    his = his + 1
+                    serialNo = serialNo + 1
                 Next
 
                 If Val(hidHeight.Value) > 1 Then grdProcedure.PageSize = Val(hidHeight.Value)
@@ -270,7 +270,7 @@ Partial Class FrontDesk_ProcedureRateTabular
     End Sub
     Public Sub OPProcedureRate(Optional ByVal sFilter As String = "", Optional ByVal _incon As String = "")
         Dim _settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim his As Integer = 0
+        Dim serialNo As Integer = 0
         Dim dtschemecolumn As DataTable = New DataTable
         Dim dvProcedureRate As DataView = New DataView
 
@@ -308,10 +308,10 @@ Partial Class FrontDesk_ProcedureRateTabular
                 End If
 
 
-                his = 1
+                serialNo = 1
                 For Each obj In groups
                     Dim procedureDetailsnew As DataRow = dtdynamic.NewRow()
-                    procedureDetailsnew("Sl#") = his
+                    procedureDetailsnew("Sl#") = serialNo
                     procedureDetailsnew("Procedure") = obj(0)("PDC_DESC")
                     procedureDetailsnew("Hospital Rate") = FormatNumber(obj(0)("PDN_RATE"), hiddecimalcount.Value)
                     If Not IsNothing(dtschemecolumn) Then
@@ -328,7 +328,7 @@ Partial Class FrontDesk_ProcedureRateTabular
                         End If
                     End If
                     dtdynamic.Rows.Add(procedureDetailsnew)
-                    his = his + 1
+                    serialNo = serialNo + 1
                 Next
 
                 If Val(hidHeight.Value) > 1 Then grdProcedure.PageSize = Val(hidHeight.Value)
